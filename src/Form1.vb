@@ -48,6 +48,7 @@ Public Class Form1
                 ' folder with no files is never touched.
                 For Each item In FileList
                     Dim path As String = System.IO.Path.GetDirectoryName(item)
+                    item = path & "\" & System.IO.Path.GetFileName(item)
                     If My.Computer.FileSystem.FileExists(path & "\" & "Thumbs.db") Then
                         My.Computer.FileSystem.DeleteFile(path & "\" & "Thumbs.db")
                     Else
@@ -247,6 +248,7 @@ Public Class Form1
                 ProgressBar1.Value = 10
                 For Each item In FileList
                     Dim path As String = System.IO.Path.GetDirectoryName(item)
+                    item = path & "\" & System.IO.Path.GetFileName(item)
                     If My.Computer.FileSystem.FileExists(path & "\" & "Thumbs.db") Then
                         My.Computer.FileSystem.DeleteFile(path & "\" & "Thumbs.db")
                     Else
@@ -255,10 +257,10 @@ Public Class Form1
                     If item = path & "\face.mtl" Then
                         ' Deletes use DeletePermanently, so files bypass the Recycle Bin.
                         ' OnlyErrorDialogs shows a dialog only on failure.
-                        My.Computer.FileSystem.DeleteFile(path & "\face.mtl", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+                        Microsoft.VisualBasic.FileIO.FileSystem.DeleteFile(path & "\face.mtl", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
                     End If
                     If item = path & "\hair.mtl" Then
-                        My.Computer.FileSystem.DeleteFile(path & "\hair.mtl", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+                        Microsoft.VisualBasic.FileIO.FileSystem.DeleteFile(path & "\hair.mtl", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
                     End If
                     ProgressBar1.Value = 30
                     ' Written for every listed file, overwriting whatever is there.
@@ -266,38 +268,38 @@ Public Class Form1
                     File.WriteAllBytes(path & "\hair.mtl", My.Resources.hair)
                     ProgressBar1.Value = 40
                     If item = path & "\face_normal.dds" Then
-                        My.Computer.FileSystem.DeleteFile(path & "\face_normal.dds", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+                        Microsoft.VisualBasic.FileIO.FileSystem.DeleteFile(path & "\face_normal.dds", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
                     End If
                     ProgressBar1.Value = 50
                     File.WriteAllBytes(path & "\face_normal.dds", My.Resources.face_normal)
                     ProgressBar1.Value = 55
                     If item = path & "\mouthHi.mtl" Then
-                        My.Computer.FileSystem.DeleteFile(path & "\mouthHi.mtl", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+                        Microsoft.VisualBasic.FileIO.FileSystem.DeleteFile(path & "\mouthHi.mtl", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
                     End If
                     ProgressBar1.Value = 60
                     If item = path & "\oral_win32.model" Then
-                        My.Computer.FileSystem.DeleteFile(path & "\oral_win32.model", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+                        Microsoft.VisualBasic.FileIO.FileSystem.DeleteFile(path & "\oral_win32.model", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
                     End If
                     ProgressBar1.Value = 65
                     ' These four textures are deleted and never rewritten, so a converted folder
                     ' no longer contains them.
                     If item = path & "\face_edithair_specular_roughness.dds" Then
-                        My.Computer.FileSystem.DeleteFile(path & "\face_edithair_specular_roughness.dds", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+                        Microsoft.VisualBasic.FileIO.FileSystem.DeleteFile(path & "\face_edithair_specular_roughness.dds", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
                     End If
                     ProgressBar1.Value = 70
                     If item = path & "\face_edithair_normal_detail.dds" Then
-                        My.Computer.FileSystem.DeleteFile(path & "\face_edithair_normal_detail.dds", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+                        Microsoft.VisualBasic.FileIO.FileSystem.DeleteFile(path & "\face_edithair_normal_detail.dds", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
                     End If
                     ProgressBar1.Value = 75
                     If item = path & "\face_edithair.dds" Then
-                        My.Computer.FileSystem.DeleteFile(path & "\face_edithair.dds", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+                        Microsoft.VisualBasic.FileIO.FileSystem.DeleteFile(path & "\face_edithair.dds", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
                     End If
                     ProgressBar1.Value = 80
                     If item = path & "\head_normal_default.dds" Then
-                        My.Computer.FileSystem.DeleteFile(path & "\head_normal_default.dds", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+                        Microsoft.VisualBasic.FileIO.FileSystem.DeleteFile(path & "\head_normal_default.dds", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
                     End If
                     If item = path & "\face_edithair.mtl" Then
-                        My.Computer.FileSystem.DeleteFile(path & "\face_edithair.mtl", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
+                        Microsoft.VisualBasic.FileIO.FileSystem.DeleteFile(path & "\face_edithair.mtl", Microsoft.VisualBasic.FileIO.UIOption.OnlyErrorDialogs, Microsoft.VisualBasic.FileIO.RecycleOption.DeletePermanently)
                     End If
                     ' Written last, after any old copies were deleted above for this item.
                     File.WriteAllBytes(path & "\mouthHi.mtl", My.Resources.mouthHi)

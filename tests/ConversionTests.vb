@@ -98,4 +98,29 @@ Public Class ConversionTests
         Assert.Throws(Of FormatException)(Sub() closed = Press(form.Button6))
         Assert.Contains("not Base64!", System.IO.File.ReadAllText(face))
     End Sub
+
+    <Fact>
+    Public Sub Button3ConvertsEveryFaceFolderTo2016()
+        Dim old = {"face_edithair.dds", "face_edithair_normal_detail.dds", "face_edithair_specular_roughness.dds", "head_normal_default.dds"}
+        Dim written = {"face.mtl", "hair.mtl", "face_normal.dds", "mouthHi.mtl", "oral_win32.model", "face_edithair.mtl"}
+        For Each file In old.Concat(written).Concat({"Thumbs.db"})
+            Put("deep\one\" & file)
+        Next
+        Dim kept = {Put("deep\one\face.xml", "one"), Put("two\face.xml", "two")}
+
+        Assert.Equal({"DialogForm", "MessageBoxForm"}, Press(form.Button3))
+
+        Assert.Equal(100, form.ProgressBar1.Value)
+        For Each folder In {"deep\one", "two"}
+            For Each file In written
+                Dim resource = Path.GetFileNameWithoutExtension(file)
+                Assert.Equal(CType(_PC__Face_Converter.My.Resources.ResourceManager.GetObject(resource), Byte()), System.IO.File.ReadAllBytes(Path.Combine(root, folder, file)))
+            Next
+        Next
+        For Each file In old.Concat({"Thumbs.db"})
+            Assert.False(System.IO.File.Exists(Path.Combine(root, "deep\one", file)), file)
+        Next
+        Assert.Equal("one", System.IO.File.ReadAllText(kept(0)))
+        Assert.Equal("two", System.IO.File.ReadAllText(kept(1)))
+    End Sub
 End Class
