@@ -94,8 +94,7 @@ Public Class ConversionTests
         Assert.Equal(0, form.ProgressBar1.Value)
 
         Dim face = Put("bad\face.xml", FaceXml("not Base64!"))
-        Dim closed As New List(Of String)
-        Assert.Throws(Of FormatException)(Sub() closed = Press(form.Button6))
+        Assert.Throws(Of FormatException)(Sub() Press(form.Button6))
         Assert.Contains("not Base64!", System.IO.File.ReadAllText(face))
     End Sub
 
