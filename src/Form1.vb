@@ -54,9 +54,10 @@ Public Class Form1
                     Else
 
                     End If
+                    ' A folder without face.xml is no face folder, so it is left as it is.
+                    If Not My.Computer.FileSystem.FileExists(path & "\face.xml") Then Continue For
                     ' The first file of each folder triggers this copy, taken from face.xml before
-                    ' it is patched. face.xml must exist in every folder that holds a file, or
-                    ' File.Copy throws and ends the whole run.
+                    ' it is patched.
                     If My.Computer.FileSystem.FileExists(path & "\face_edithair.xml") Then
 
                     Else

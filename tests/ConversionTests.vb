@@ -67,6 +67,7 @@ Public Class ConversionTests
         Put("deep\two\face.xml", FaceXml("b2xkMg=="))
         Put("deep\two\face_edithair.xml", FaceXml("aGFpcjI="))
         Put("Thumbs.db")
+        Put("notes.txt")
 
         Assert.Equal({"DialogForm", "MessageBoxForm"}, Press(form.Button6))
 
@@ -84,6 +85,7 @@ Public Class ConversionTests
         AssertTemplateWithDif(Path.Combine(root, "deep\two\face.xml"), "b2xkMg==")
         AssertTemplateWithDif(Path.Combine(root, "deep\two\face_edithair.xml"), "aGFpcjI=")
         Assert.Empty(Directory.GetFiles(root, "Thumbs.db", SearchOption.AllDirectories))
+        Assert.Equal({Path.Combine(root, "notes.txt")}, Directory.GetFiles(root))
     End Sub
 
     <Fact>
