@@ -34,12 +34,12 @@ Public Class Form1
                     FileList.Add(artist)
                 Next
             Catch ex As Exception
-                MsgBox(ex)
+                MsgBox(ex.Message)
             End Try
             Try
                 Call DirSearch(SearchFolders, FileList)
             Catch ex As Exception
-                MsgBox(ex)
+                MsgBox(ex.Message)
             End Try
             ' An empty selection writes nothing and shows no message.
             If Not FileList.Count <= 0 Then
@@ -238,12 +238,12 @@ Public Class Form1
                     FileList.Add(artist)
                 Next
             Catch ex As Exception
-                MsgBox(ex)
+                MsgBox(ex.Message)
             End Try
             Try
                 Call DirSearch(SearchFolders, FileList)
             Catch ex As Exception
-                MsgBox(ex)
+                MsgBox(ex.Message)
             End Try
             If Not FileList.Count <= 0 Then
                 ProgressBar1.Value = 10
@@ -318,17 +318,17 @@ Public Class Form1
     ''' sDir itself are never added, so the caller lists them.
     ''' </summary>
     Public Shared Sub DirSearch(ByVal sDir As String, ByRef files As ArrayList)
-        Try
-            For Each d As String In Directory.GetDirectories(sDir)
+        For Each d As String In Directory.GetDirectories(sDir)
+            Try
                 For Each f As String In Directory.GetFiles(d)
                     files.Add(f)
                 Next
                 DirSearch(d, files)
-            Next
-        Catch excpt As System.Exception
-            ' A failure such as a denied folder is only written to debug output. The remaining
-            ' folders at that level are skipped, and FileList keeps whatever was added so far.
-            System.Diagnostics.Debug.WriteLine(excpt.Message)
-        End Try
+            Catch excpt As System.Exception
+                ' A failure such as a denied folder is only written to debug output. That folder
+                ' is skipped, and the folders beside it are still searched.
+                System.Diagnostics.Debug.WriteLine(excpt.Message)
+            End Try
+        Next
     End Sub
 End Class
