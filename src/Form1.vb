@@ -30,8 +30,8 @@ Public Class Form1
             ' two lists never overlap.
             Dim SearchFolders As String = FolderBrowserDialog.SelectedPath
             Try
-                For Each artist As String In Directory.GetFiles(SearchFolders)
-                    FileList.Add(artist)
+                For Each filePath As String In Directory.GetFiles(SearchFolders)
+                    FileList.Add(filePath)
                 Next
             Catch ex As Exception
                 MsgBox(ex.Message)
@@ -234,8 +234,8 @@ Public Class Form1
             End If
             Dim SearchFolders As String = FolderBrowserDialog.SelectedPath
             Try
-                For Each artist As String In Directory.GetFiles(SearchFolders)
-                    FileList.Add(artist)
+                For Each filePath As String In Directory.GetFiles(SearchFolders)
+                    FileList.Add(filePath)
                 Next
             Catch ex As Exception
                 MsgBox(ex.Message)
