@@ -71,8 +71,7 @@ Public Class Form1
                         If text.Contains(eyeHi_old) Then
                             Dim text2 = text.Replace(eyeHi_old, oral_old).Replace(eyeHi_new, mouthHi_new)
                             My.Computer.FileSystem.WriteAllText(path & "\face.xml", text2, False)
-                            Dim dataList As New List(Of Byte)
-                            dataList = My.Computer.FileSystem.ReadAllBytes(path & "\face.xml").ToList
+                            Dim dataList = My.Computer.FileSystem.ReadAllBytes(path & "\face.xml").ToList
                             ' Removes bytes 2, 1 and 0, where the UTF-8 byte order mark written by
                             ' WriteAllText sits, so the file starts directly with the XML text.
                             ' Counting down keeps the lower indices valid while items are removed.
@@ -92,8 +91,7 @@ Public Class Form1
                         If text.Contains(eyeHi_old) Then
                             Dim text2 = text.Replace(eyeHi_old, oral_old).Replace(eyeHi_new, mouthHi_new)
                             My.Computer.FileSystem.WriteAllText(path & "\face_edithair.xml", text2, False)
-                            Dim dataList As New List(Of Byte)
-                            dataList = My.Computer.FileSystem.ReadAllBytes(path & "\face_edithair.xml").ToList
+                            Dim dataList = My.Computer.FileSystem.ReadAllBytes(path & "\face_edithair.xml").ToList
                             ' Same three-byte strip as for face.xml.
                             For i = 2 To 0 Step -1
                                 dataList.RemoveAt(i)
@@ -173,8 +171,7 @@ Public Class Form1
                         F.Value = facemodel
                         My.Computer.FileSystem.DeleteFile(path & "\face.xml")
                         xml.Save(path & "\face.xml")
-                        Dim dataList As New List(Of Byte)
-                        dataList = My.Computer.FileSystem.ReadAllBytes(path & "\face.xml").ToList
+                        Dim dataList = My.Computer.FileSystem.ReadAllBytes(path & "\face.xml").ToList
                         ' Same three-byte strip, since XElement.Save also writes the byte order
                         ' mark.
                         For i = 2 To 0 Step -1
