@@ -157,18 +157,18 @@ Public Class Form1
                         ' from the old file.
                         Dim xml = XElement.Load(path & "\face.xml")
                         ' First throws if the root has no direct dif child.
-                        Dim F As XElement = xml.Elements("dif").First
+                        Dim dif As XElement = xml.Elements("dif").First
                         ' Decoding throws FormatException when the dif text is not Base64, which
                         ' stops the run before face.xml is deleted below.
-                        Dim Bytes As Byte() = System.Convert.FromBase64String(F.Value)
-                        facemodel = F.Value
+                        Dim Bytes As Byte() = System.Convert.FromBase64String(dif.Value)
+                        facemodel = dif.Value
                         ' face2.xml is a scratch file. Any existing file with that name is
                         ' overwritten and then deleted at the end of this block.
                         File.WriteAllText(path & "\face2.xml", My.Resources.face1)
                         xml = XElement.Load(path & "\face2.xml")
-                        F = xml.Elements("dif").First
-                        Bytes = System.Convert.FromBase64String(F.Value)
-                        F.Value = facemodel
+                        dif = xml.Elements("dif").First
+                        Bytes = System.Convert.FromBase64String(dif.Value)
+                        dif.Value = facemodel
                         My.Computer.FileSystem.DeleteFile(path & "\face.xml")
                         xml.Save(path & "\face.xml")
                         Dim dataList = My.Computer.FileSystem.ReadAllBytes(path & "\face.xml").ToList
@@ -182,14 +182,14 @@ Public Class Form1
                         ' face_edithair.xml is rebuilt the same way, keeping its own dif value.
                         If My.Computer.FileSystem.FileExists(path & "\face_edithair.xml") Then
                             Dim xml_hair = XElement.Load(path & "\face_edithair.xml")
-                            Dim F_hair As XElement = xml_hair.Elements("dif").First
-                            Dim Bytes_hair As Byte() = System.Convert.FromBase64String(F_hair.Value)
-                            facemodel = F_hair.Value
+                            Dim dif_hair As XElement = xml_hair.Elements("dif").First
+                            Dim Bytes_hair As Byte() = System.Convert.FromBase64String(dif_hair.Value)
+                            facemodel = dif_hair.Value
                             File.WriteAllText(path & "\face_edithair2.xml", My.Resources.face1)
                             xml_hair = XElement.Load(path & "\face_edithair2.xml")
-                            F_hair = xml_hair.Elements("dif").First
-                            Bytes_hair = System.Convert.FromBase64String(F_hair.Value)
-                            F_hair.Value = facemodel
+                            dif_hair = xml_hair.Elements("dif").First
+                            Bytes_hair = System.Convert.FromBase64String(dif_hair.Value)
+                            dif_hair.Value = facemodel
                             My.Computer.FileSystem.DeleteFile(path & "\face_edithair.xml")
                             xml_hair.Save(path & "\face_edithair.xml")
                             dataList = My.Computer.FileSystem.ReadAllBytes(path & "\face_edithair.xml").ToList
